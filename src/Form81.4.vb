@@ -419,7 +419,7 @@ Partial Public Class Form81
 
     Function Kouten(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, x4 As Integer, y4 As Integer) As Integer()
         ' New Integer(2) holds indexes 0 to 2; the point goes into 1 and 2, and index 0 stays 0.
-        Kouten = New Integer(2) {}                           '戻り値を含む配列の宣言
+        Dim kt() As Integer = New Integer(2) {}              '戻り値を含む配列の宣言
 
         Dim kx As Integer                               '交点座標
         Dim ky As Integer
@@ -461,10 +461,10 @@ Partial Public Class Form81
         '   y1 = y2, y3 = y4なら　共に直線 y=y1=y2, Y=y3=y4
 
 
-        Kouten(1) = kx          '戻り値　拡張された配列に値を入れる
-        Kouten(2) = ky          '　kx,kyは交点座標
+        kt(1) = kx              '戻り値　拡張された配列に値を入れる
+        kt(2) = ky              '　kx,kyは交点座標
 
-        Exit Function
+        Return kt
 
     End Function
 

@@ -338,7 +338,7 @@ Partial Public Class Form81
         Else
             mkota(1) = "#" + n1.ToString + "/" + d1.ToString + "#@cm@~"
         End If
-        monst(1) = "　辺AB,BE,CF上に点G,H,Iをとり，FG+GB,DH+HC,EI+IAがそれぞれ" + _
+        monst(1) = "　辺AD,BE,CF上に点G,H,Iをとり，FG+GB,DH+HC,EI+IAがそれぞれ" + _
             "最小値になったとき，面GHIで切り取った三角柱の下の部分の体積を求めなさい。"
         monst(2) = "体積"
         monst(3) = ""
