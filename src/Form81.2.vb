@@ -147,7 +147,7 @@ Partial Public Class Form81
                 g.DrawString(cha, fnt, Brushes.Black, xx + dx + 3, yy)
                 dx += cha.Length * 16
                 t += cha.Length
-                g.DrawArc(pen1b, dx - cha.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
+                g.DrawArc(pen1b, xx + dx - cha.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
             ElseIf Strings.Left(st, 1) = "Æ" Then           '+-
 
                 ' The plus-minus sign is built from + and - drawn 10 px apart vertically.
@@ -235,7 +235,7 @@ Partial Public Class Form81
                             End If
 
                         Next
-                        If s1.IndexOf("√") > 0 Then
+                        If s1.IndexOf("√") >= 0 Then
                             g.DrawLine(pen1b, xx8 + x4, yy - 11, xx8 + x4 + 15 * xx9 - 7, yy - 11)      '上の線
                         End If
 
@@ -382,6 +382,8 @@ Partial Public Class Form81
             End If
             st = st.Remove(0, 1)
         Next
+        g3.Dispose()
+        bit3.Dispose()
     End Sub
 
 #End Region

@@ -141,7 +141,7 @@ Partial Class Form81
                 g3.DrawString(tm, fnt, Brushes.Black, xx + xx1 + 3, yy)
                 xx1 = xx1 + (tm.Length) * 16
                 mozisuu = mozisuu + (tm.Length)
-                g3.DrawArc(pen1b, xx1 - (tm.Length) * 8 - 8, yy - 2, 24, 10, 185, 170)
+                g3.DrawArc(pen1b, xx + xx1 - (tm.Length) * 8 - 8, yy - 2, 24, 10, 185, 170)
             ElseIf Strings.Left(st, 1) = "Æ" Then   '±
                 g3.DrawString("+", fnt, Brushes.Black, xx + xx1 + 3, yy - 2)
                 g3.DrawString("-", fnt, Brushes.Black, xx + xx1 + 3, yy + 8)
@@ -339,6 +339,8 @@ Partial Class Form81
             st = st.Remove(0, 1)
 
         Next
+        ng.Dispose()
+        bmp.Dispose()
     End Sub
 
 

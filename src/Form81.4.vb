@@ -285,7 +285,6 @@ Partial Public Class Form81
                                     pg.DrawString(num2.ToString, fnt1, Brushes.Black, x0 + ofsx + 5, 23 + y0 - 12)
                                     h = (num2.ToString.Length * 13) + 5
                                     pg.DrawLine(pen2b, x0 + ofsx + 5, 25 + y0 - 12, x0 + ofsx + h + 7, 25 + y0 - 12)
-                                    ofsx = ofsx + h + 7 + 5
                                     keta = keta + num2.ToString.Length + 1
                                 Else
                                     k = (num1.ToString.Length - num2.ToString.Length) * 7
@@ -446,9 +445,9 @@ Partial Public Class Form81
             ' These three-factor products are Integer arithmetic, and differences near 1,300 per
             ' axis already pass Integer.MaxValue.
             k = (y3 - y2) * (x2 - x1) * (x4 - x3) + x2 * (y2 - y1) * (x4 - x3) - x3 * (y4 - y3) * (x2 - x1)
-            ' Parallel lines make n zero. Then k / n is a Double infinity or NaN, and storing it
-            ' in the Integer kx throws OverflowException. Otherwise the quotient is rounded half
-            ' to even, not truncated.
+            ' Parallel lines make n zero and have no intersection: the array comes back all 0.
+            ' Otherwise the quotient is rounded half to even, not truncated.
+            If n = 0 Then Return kt
             kx = k / n
             k = (x2 - x1) * (y4 - y3) - (x4 - x3) * (y2 - y1)
             ' This is the same solution with x and y swapped; the example above gives n = -8, k =

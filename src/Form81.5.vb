@@ -136,9 +136,9 @@ Partial Public Class Form81
                         Next
                         nnn = xxa + 7
                         If n <> 0 Then pg.DrawLine(pen2b, n, replong_y - 12 + 2, nnn, replong_y - 12 + 1)
+                        pg.DrawString(mozi, fnt1, Brushes.Black, xxa + 5, replong_y - 12) 'ミニセンチ記号
                     End If
                 End If
-                pg.DrawString(mozi, fnt1, Brushes.Black, xxa + 5, replong_y - 12) 'ミニセンチ記号
                 ' Returns the length divided by bai, rounded when stored. A bai of zero gives
                 ' Infinity, and the conversion to Integer overflows.
                 Senatailong = ln / bai
@@ -198,7 +198,7 @@ Partial Public Class Form81
                             Case Else
                                 ' A denominator of "1" shows only the numerator.
                                 If buncpy = "1" Then  '分母が１だと分子のみの表示にする。分母と分子の位置１５　53/1
-                                    g.DrawString(cpy, fnt1, Brushes.Black, xxa + xxxa, yoko4) '分子
+                                    pg.DrawString(cpy, fnt1, Brushes.Black, xxa + xxxa, yoko4) '分子
                                     xxxa = xxxa + (cpy.Length * 15) '15=数字一つの長さ
                                     nnn = nnn + cpy.ToString.Length '数字の桁数を求める
                                 Else
@@ -211,7 +211,6 @@ Partial Public Class Form81
                                         pg.DrawString(buncpy.ToString, fnt1, Brushes.Black, xxa + xxxa + 5, 23 + yoko4 - 12)
                                         cpytenlong = (buncpy.ToString.Length * 13) + 5
                                         pg.DrawLine(pen2b, xxa + xxxa + 5, 25 + yoko4 - 12, xxa + xxxa + cpytenlong + 7, 25 + yoko4 - 12)  ' pen2bは２つ
-                                        xxxa = xxxa + cpytenlong + 7 + 5 '１２は√の時＋１つ7+5=x軸  buncpyは分母
                                         nnn = nnn + buncpy.ToString.Length + 1
                                     Else '分子多い場合　 123/4
                                         replong = (cpy.ToString.Length - buncpy.ToString.Length) * 7 '桁数の差に７を掛ける。桁数が多いほど広がる。

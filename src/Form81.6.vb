@@ -246,10 +246,8 @@ Partial Public Class Form81
         b = (y2 - y1) * (y2 - y1) + (x2 - x1) * (x2 - x1)
         x = a / b
 
-        ' y is read off the line through points 1 and 2 at the already rounded x, so both results
-        ' are whole pixels.
-        a = (y2 - y1) * (x - x1) + y1 * (x2 - x1)
-        b = x2 - x1
+        ' y is found the same way with x and y swapped, so a vertical line works too.
+        a = (x3 - x1) * (y2 - y1) * (x2 - x1) + y3 * (y2 - y1) * (y2 - y1) + y1 * (x2 - x1) * (x2 - x1)
         y = a / b
 
         tky(1) = x

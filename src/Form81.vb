@@ -112,6 +112,8 @@ Partial Public Class Form81
         k.DrawString("{", fntc, Brushes.Black, 0, 0)
 
         g3.DrawImage(kc, xx - 10, yy - 13, 30, bai)
+        k.Dispose()
+        kc.Dispose()
     End Sub
     ''' <summary>
     ''' Works like kakko but draws on g (img) instead of g3.
@@ -123,5 +125,7 @@ Partial Public Class Form81
         k.DrawString("{", fntc, Brushes.Black, 0, 0)
 
         g.DrawImage(kc, xx - 10, yy - 13, 30, bai)
+        k.Dispose()
+        kc.Dispose()
     End Sub
 End Class

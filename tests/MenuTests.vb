@@ -52,6 +52,8 @@ Public Class MenuTests
                 Assert.Equal(n, Syurui(f.mondai(i)))
                 Assert.True(Kuro(kc(i - 1), New Rectangle(0, 0, 600, 600)))
             Next
+            ' The prism's G is drawn on edge AD.
+            If n = 4 Then Assert.StartsWith("　辺AD,BE,CF上に点G", f.mondai(1))
             ' The preview holds the sixth problem: its question, and its figure below the text.
             Assert.Equal(f.mondai(6), f.monst(1))
             Dim preview As Bitmap = f.PictureBox1.Image
@@ -81,10 +83,14 @@ Public Class MenuTests
     End Sub
 
     <Fact>
-    Sub KoutenGivesTheIntersection()
+    Sub KoutenAndTktenGiveTheirPoints()
         Dim f = MyProject.Forms.Form81
         Assert.Equal({0, 1, 1}, f.Kouten(0, 0, 2, 2, 0, 2, 2, 0))
         Assert.Equal({0, 30, 45}, f.Kouten(30, 0, 30, 100, 0, 15, 60, 75))
+        ' Parallel lines have no intersection.
+        Assert.Equal({0, 0, 0}, f.Kouten(0, 0, 2, 0, 0, 1, 2, 1))
+        ' The foot of the perpendicular on a vertical line.
+        Assert.Equal({0, 0, 3}, f.Tkten(0, 0, 0, 10, 5, 3))
     End Sub
 
     <Fact>
