@@ -362,7 +362,7 @@ Partial Class Form81
         npen.DashPattern = New Single() {4, 4, 4, 4}
 
         ' The angle of AB is stored as an Integer, so it is rounded to whole degrees.
-        Dim knkk As Integer = Math.Atan2(by - ay, bx - ax) * 180 / Math.PI
+        Dim kakudo As Integer = Math.Atan2(by - ay, bx - ax) * 180 / Math.PI
         Dim cx, cx2, cx3, cy, cy2, cy3, cy4, cx5, cy5, ksh As Integer
         ' Each half is a Double before the sum, so odd coordinates are not truncated; the Integer
         ' store rounds half to even.
@@ -374,12 +374,12 @@ Partial Class Form81
                 ' Points a quarter and three quarters along AB are moved 25 px along (sin k, -cos
                 ' k), perpendicular to AB, and the midpoint is moved 32 px. For A(0,0), B(100,0)
                 ' this gives (25,-25), (75,-25) and (50,-32), above the segment on screen.
-                cx = (bx + ax * 3) / 4 + 25 * Math.Cos((90 - knkk) / 180 * Math.PI)
-                cy = (by + ay * 3) / 4 - 25 * Math.Sin((90 - knkk) / 180 * Math.PI)
-                cx2 = (ax + bx * 3) / 4 + 25 * Math.Cos((90 - knkk) / 180 * Math.PI)
-                cy2 = (ay + by * 3) / 4 - 25 * Math.Sin((90 - knkk) / 180 * Math.PI)
-                cx3 = cx5 + 32 * Math.Cos((90 - knkk) / 180 * Math.PI)
-                cy3 = cy5 - 32 * Math.Sin((90 - knkk) / 180 * Math.PI)
+                cx = (bx + ax * 3) / 4 + 25 * Math.Cos((90 - kakudo) / 180 * Math.PI)
+                cy = (by + ay * 3) / 4 - 25 * Math.Sin((90 - kakudo) / 180 * Math.PI)
+                cx2 = (ax + bx * 3) / 4 + 25 * Math.Cos((90 - kakudo) / 180 * Math.PI)
+                cy2 = (ay + by * 3) / 4 - 25 * Math.Sin((90 - kakudo) / 180 * Math.PI)
+                cx3 = cx5 + 32 * Math.Cos((90 - kakudo) / 180 * Math.PI)
+                cy3 = cy5 - 32 * Math.Sin((90 - kakudo) / 180 * Math.PI)
                 If sen = 0 Then
                     ksh = -15
                     cy4 = -30
@@ -388,12 +388,12 @@ Partial Class Form81
                     cy4 = -20
                 End If
             Case 2
-                cx = (bx + ax * 3) / 4 - 25 * Math.Cos((90 - knkk) / 180 * Math.PI)
-                cy = (by + ay * 3) / 4 + 25 * Math.Sin((90 - knkk) / 180 * Math.PI)
-                cx2 = (ax + bx * 3) / 4 - 25 * Math.Cos((90 - knkk) / 180 * Math.PI)
-                cy2 = (ay + by * 3) / 4 + 25 * Math.Sin((90 - knkk) / 180 * Math.PI)
-                cx3 = cx5 - 32 * Math.Cos((90 - knkk) / 180 * Math.PI)
-                cy3 = cy5 + 32 * Math.Sin((90 - knkk) / 180 * Math.PI)
+                cx = (bx + ax * 3) / 4 - 25 * Math.Cos((90 - kakudo) / 180 * Math.PI)
+                cy = (by + ay * 3) / 4 + 25 * Math.Sin((90 - kakudo) / 180 * Math.PI)
+                cx2 = (ax + bx * 3) / 4 - 25 * Math.Cos((90 - kakudo) / 180 * Math.PI)
+                cy2 = (ay + by * 3) / 4 + 25 * Math.Sin((90 - kakudo) / 180 * Math.PI)
+                cx3 = cx5 - 32 * Math.Cos((90 - kakudo) / 180 * Math.PI)
+                cy3 = cy5 + 32 * Math.Sin((90 - kakudo) / 180 * Math.PI)
                 If sen = 0 Then
                     ksh = -15
                     cy4 = -30
@@ -410,8 +410,8 @@ Partial Class Form81
         Dim u3 As New Point(bx, by)
         Dim u33 As New Point(cx3, cy3)
 
-        Dim Potns1() As Point = {u1, u2, u33, u22, u3}
-        pg.DrawCurve(npen, Potns1, 0.5)
+        Dim points() As Point = {u1, u2, u33, u22, u3}
+        pg.DrawCurve(npen, points, 0.5)
 
         If sen = 0 Then
             pg.DrawString(sh, fnte, Brushes.Black, cx3 + ksh, cy3 + cy4)

@@ -357,7 +357,7 @@ Partial Public Class Form81
         Dim ax(20) As Integer
         Dim ay(20) As Integer
         Dim xx, yy As Integer
-        Dim ll, rr, uu, dd As Integer
+        Dim xmax, ymax, xmin, ymin As Integer
 
         Dim tk(2) As Integer
 
@@ -405,42 +405,41 @@ Partial Public Class Form81
 
         Dim monst As String
 
-        Dim mbe As Integer
+        Dim mab As Integer
 
-        mbe = Senatai(ax(3), ay(3), ax(1), ay(1), len, 1, mbe.ToString, False, 1, False)
+        mab = Senatai(ax(3), ay(3), ax(1), ay(1), len, 1, mab.ToString, False, 1, False)
 
-        Dim me2c As Integer
+        Dim mae As Integer
 
-        me2c = Senatai(ax(3), ay(3), ax(5), ay(5), len, 1, mbe.ToString, False, 1, False)
+        mae = Senatai(ax(3), ay(3), ax(5), ay(5), len, 1, mab.ToString, False, 1, False)
 
-        ' ll and uu end as the largest and smallest x, and rr and dd as the largest and smallest
-        ' y. The figure is then moved so the middle of that box lands at (330, 330). mbe and me2c
+        ' The figure is moved so the middle of its bounding box lands at (330, 330). mab and mae
         ' were taken before this move, which keeps lengths unchanged.
-        ll = ax(1)
-        uu = ax(1)
-        rr = ay(1)
-        dd = ay(1)
+        xmax = ax(1)
+        xmin = ax(1)
+        ymax = ay(1)
+        ymin = ay(1)
 
         For i As Integer = 2 To 5
-            If ax(i) > ll Then
-                ll = ax(i)
+            If ax(i) > xmax Then
+                xmax = ax(i)
             End If
 
-            If ax(i) < uu Then
-                uu = ax(i)
+            If ax(i) < xmin Then
+                xmin = ax(i)
             End If
 
-            If ay(i) > rr Then
-                rr = ay(i)
+            If ay(i) > ymax Then
+                ymax = ay(i)
             End If
 
-            If ay(i) < dd Then
-                dd = ay(i)
+            If ay(i) < ymin Then
+                ymin = ay(i)
             End If
         Next
 
-        xx = (ll + uu) / 2
-        yy = (rr + dd) / 2
+        xx = (xmax + xmin) / 2
+        yy = (ymax + ymin) / 2
 
         For i As Integer = 1 To 5
             ax(i) = ax(i) - (xx - 330)
@@ -479,9 +478,9 @@ Partial Public Class Form81
 
         rkaku3(ax(1), ay(1), ax(5), ay(5), ax(2), ay(2))
 
-        Senatai(ax(1), ay(1), ax(3), ay(3), len, 2, mbe.ToString, True, 2, True)
+        Senatai(ax(1), ay(1), ax(3), ay(3), len, 2, mab.ToString, True, 2, True)
 
-        Senatai(ax(3), ay(3), ax(5), ay(5), len, 2, me2c.ToString, True, 2, True)
+        Senatai(ax(3), ay(3), ax(5), ay(5), len, 2, mae.ToString, True, 2, True)
 
         Senatai(ax(5), ay(5), ax(4), ay(4), len, 2, "x", False, 2, True)
 
@@ -492,11 +491,11 @@ Partial Public Class Form81
 
         Dim kg As Integer
 
-        ' The answer is x = ED = AB²/AE. mbe and me2c are the values later passed to Senatai as
+        ' The answer is x = ED = AB²/AE. mab and mae are the values later passed to Senatai as
         ' the labels on AB and AE.
-        hs1 = mbe * mbe
+        hs1 = mab * mab
 
-        hs2 = me2c
+        hs2 = mae
 
         kg = 1
 
@@ -540,7 +539,7 @@ Partial Public Class Form81
         Dim ax(10) As Integer
         Dim ay(10) As Integer
         Dim xx, yy As Integer
-        Dim ll, rr, uu, dd As Integer
+        Dim xmax, ymax, xmin, ymin As Integer
 
         hpen.DashPattern = New Single() {5, 5, 5, 5}
 
@@ -580,31 +579,31 @@ Partial Public Class Form81
         ax(5) = ax(4) + 250
         ay(5) = ay(4)
 
-        ll = ax(1)
-        uu = ax(1)
-        rr = ay(1)
-        dd = ay(1)
+        xmax = ax(1)
+        xmin = ax(1)
+        ymax = ay(1)
+        ymin = ay(1)
 
         For i As Integer = 2 To 5
-            If ax(i) > ll Then
-                ll = ax(i)
+            If ax(i) > xmax Then
+                xmax = ax(i)
             End If
 
-            If ax(i) < uu Then
-                uu = ax(i)
+            If ax(i) < xmin Then
+                xmin = ax(i)
             End If
 
-            If ay(i) > rr Then
-                rr = ay(i)
+            If ay(i) > ymax Then
+                ymax = ay(i)
             End If
 
-            If ay(i) < dd Then
-                dd = ay(i)
+            If ay(i) < ymin Then
+                ymin = ay(i)
             End If
         Next
 
-        xx = (ll + uu) / 2
-        yy = (rr + dd) / 2
+        xx = (xmax + xmin) / 2
+        yy = (ymax + ymin) / 2
 
         For i As Integer = 1 To 5
             ax(i) = ax(i) - (xx - 300)

@@ -18,8 +18,8 @@ Partial Public Class Form81
         Dim cha, cha1 As String
         ' Scratch bitmap for brackets: a glyph drawn here at 50x100 is later stretched to 50x200,
         ' so it stands twice as tall and can span a fraction.
-        Dim bit3 As New Bitmap(50, 100)
-        Dim g3 As Graphics = Graphics.FromImage(bit3)
+        Dim bmp As New Bitmap(50, 100)
+        Dim ng As Graphics = Graphics.FromImage(bmp)
         Dim rutoon As Boolean
         Dim a As Integer
         Dim xx8, xx9 As Integer
@@ -83,27 +83,27 @@ Partial Public Class Form81
             ElseIf Strings.Left(st, 1) = "Í" Then
                 ' Clearing to white first stops the previous bracket glyph from showing through.
                 ' The negative x offsets trim the glyph's left bearing.
-                g3.FillRectangle(Brushes.White, 0, 0, 50, 100)
-                g3.DrawString("(", fnt, Brushes.Black, -7.0F, 0.0F)
-                g.DrawImage(bit3, xx + dx + 5, yy - 12, 50, 200)
+                ng.FillRectangle(Brushes.White, 0, 0, 50, 100)
+                ng.DrawString("(", fnt, Brushes.Black, -7.0F, 0.0F)
+                g.DrawImage(bmp, xx + dx + 5, yy - 12, 50, 200)
                 dx += 11
                 t += 1
             ElseIf Strings.Left(st, 1) = "Ì" Then
-                g3.FillRectangle(Brushes.White, 0, 0, 50, 100)
-                g3.DrawString(")", fnt, Brushes.Black, -4.0F, 0.0F)
-                g.DrawImage(bit3, xx + dx + 3, yy - 12, 50, 200)
+                ng.FillRectangle(Brushes.White, 0, 0, 50, 100)
+                ng.DrawString(")", fnt, Brushes.Black, -4.0F, 0.0F)
+                g.DrawImage(bmp, xx + dx + 3, yy - 12, 50, 200)
                 dx += 14 - 5 + 3
                 t += 1
             ElseIf Strings.Left(st, 1) = "Ú" Then
-                g3.FillRectangle(Brushes.White, 0, 0, 50, 100)
-                g3.DrawString("{", fnt, Brushes.Black, -7.0F, 0.0F)
-                g.DrawImage(bit3, xx + dx + 5, yy - 12, 50, 200)
+                ng.FillRectangle(Brushes.White, 0, 0, 50, 100)
+                ng.DrawString("{", fnt, Brushes.Black, -7.0F, 0.0F)
+                g.DrawImage(bmp, xx + dx + 5, yy - 12, 50, 200)
                 dx += 11
                 t += 1
             ElseIf Strings.Left(st, 1) = "Ù" Then
-                g3.FillRectangle(Brushes.White, 0, 0, 50, 100)
-                g3.DrawString("}", fnt, Brushes.Black, -4.0F, 0.0F)
-                g.DrawImage(bit3, xx + dx + 3, yy - 12, 50, 200)
+                ng.FillRectangle(Brushes.White, 0, 0, 50, 100)
+                ng.DrawString("}", fnt, Brushes.Black, -4.0F, 0.0F)
+                g.DrawImage(bmp, xx + dx + 3, yy - 12, 50, 200)
                 dx += 14 - 5 + 3
                 t += 1
             ElseIf Strings.Left(st, 1) = "&" Then
@@ -382,8 +382,8 @@ Partial Public Class Form81
             End If
             st = st.Remove(0, 1)
         Next
-        g3.Dispose()
-        bit3.Dispose()
+        ng.Dispose()
+        bmp.Dispose()
     End Sub
 
 #End Region

@@ -178,7 +178,7 @@ Partial Public Class Form81
     Public Sub mon1()
         monnum = 1
         Dim cn, now, i1, st1 As Integer
-        Dim w4, wrong As String
+        Dim w4, kotae As String
         Dim ck As Boolean
         ' Both pictures are cleared and the answer panel is reattached before generating, so
         ' nothing from the previous set stays visible.
@@ -203,17 +203,17 @@ Partial Public Class Form81
             ' This ends only because the generator can give at least six different answers. Monq16
             ' gives twelve: three scales times four cases, all distinct.
             Do
-                wrong = ""
+                kotae = ""
                 w4 = ""
                 ck = False
 
                 Monq11()
-                wrong = mkota(1)
+                kotae = mkota(1)
                 ' Slots not yet filled still hold "" from the clearing above, and Monq16 never
                 ' returns an empty answer. Comparing against all five earlier slots on every pass
                 ' is therefore enough.
                 For st1 = 1 To cn - 1
-                    If wrong = monkotas(st1) Then
+                    If kotae = monkotas(st1) Then
                         ck = True
                     End If
                 Next
@@ -223,7 +223,7 @@ Partial Public Class Form81
             mondai(now) = monst(1)
             mondai(now + 10) = monst(2)
             mondai(now + 20) = monst(3)
-            monkotas(now) = wrong
+            monkotas(now) = kotae
             monkotas(now + 10) = mkota(2)
 
 
@@ -258,7 +258,7 @@ Partial Public Class Form81
     Public Sub mon2()
         monnum = 2
         Dim cn, now, i1, st1 As Integer
-        Dim w4, wrong As String
+        Dim w4, kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -276,14 +276,14 @@ Partial Public Class Form81
         For i1 = 1 To cn
             now = now + 1
             Do
-                wrong = ""
+                kotae = ""
                 w4 = ""
                 ck = False
 
                 Monq12()
-                wrong = mkota(1)
+                kotae = mkota(1)
                 For st1 = 1 To cn - 1
-                    If wrong = monkotas(st1) Then
+                    If kotae = monkotas(st1) Then
                         ck = True
                     End If
                 Next
@@ -291,7 +291,7 @@ Partial Public Class Form81
             mondai(now) = monst(1)
             mondai(now + 10) = monst(2)
             mondai(now + 20) = monst(3)
-            monkotas(now) = wrong
+            monkotas(now) = kotae
             monkotas(now + 10) = mkota(2)
 
 
@@ -322,7 +322,7 @@ Partial Public Class Form81
     Public Sub mon3()
         monnum = 3
         Dim cn, now, i1, st1 As Integer
-        Dim w4, wrong As String
+        Dim w4, kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -340,14 +340,14 @@ Partial Public Class Form81
         For i1 = 1 To cn
             now = now + 1
             Do
-                wrong = ""
+                kotae = ""
                 w4 = ""
                 ck = False
 
                 Monq13()
-                wrong = mkota(1)
+                kotae = mkota(1)
                 For st1 = 1 To cn - 1
-                    If wrong = monkotas(st1) Then
+                    If kotae = monkotas(st1) Then
                         ck = True
                     End If
                 Next
@@ -355,7 +355,7 @@ Partial Public Class Form81
             mondai(now) = monst(1)
             mondai(now + 10) = monst(2)
             mondai(now + 20) = monst(3)
-            monkotas(now) = wrong
+            monkotas(now) = kotae
             monkotas(now + 10) = mkota(2)
 
 
@@ -386,7 +386,7 @@ Partial Public Class Form81
     Public Sub mon4()
         monnum = 3
         Dim cn, now, i1, st1 As Integer
-        Dim w4, wrong As String
+        Dim w4, kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -404,14 +404,14 @@ Partial Public Class Form81
         For i1 = 1 To cn
             now = now + 1
             Do
-                wrong = ""
+                kotae = ""
                 w4 = ""
                 ck = False
 
                 Monq14()
-                wrong = mkota(1)
+                kotae = mkota(1)
                 For st1 = 1 To cn - 1
-                    If wrong = monkotas(st1) Then
+                    If kotae = monkotas(st1) Then
                         ck = True
                     End If
                 Next
@@ -419,7 +419,7 @@ Partial Public Class Form81
             mondai(now) = monst(1)
             mondai(now + 10) = monst(2)
             mondai(now + 20) = monst(3)
-            monkotas(now) = wrong
+            monkotas(now) = kotae
             monkotas(now + 10) = mkota(2)
 
 
@@ -450,7 +450,7 @@ Partial Public Class Form81
     Public Sub mon5()
         monnum = 3
         Dim cn, now, i1, st1 As Integer
-        Dim w4, wrong As String
+        Dim w4, kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -468,14 +468,14 @@ Partial Public Class Form81
         For i1 = 1 To cn
             now = now + 1
             Do
-                wrong = ""
+                kotae = ""
                 w4 = ""
                 ck = False
 
                 Monq15()
-                wrong = mkota(1)
+                kotae = mkota(1)
                 For st1 = 1 To cn - 1
-                    If wrong = monkotas(st1) Then
+                    If kotae = monkotas(st1) Then
                         ck = True
                     End If
                 Next
@@ -483,7 +483,7 @@ Partial Public Class Form81
             mondai(now) = monst(1)
             mondai(now + 10) = monst(2)
             mondai(now + 20) = monst(3)
-            monkotas(now) = wrong
+            monkotas(now) = kotae
             monkotas(now + 10) = mkota(2)
 
 
@@ -515,7 +515,7 @@ Partial Public Class Form81
     Public Sub mon6()
         monnum = 3
         Dim cn, now, i1, st1 As Integer
-        Dim w4, wrong As String
+        Dim w4, kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -533,14 +533,14 @@ Partial Public Class Form81
         For i1 = 1 To cn
             now = now + 1
             Do
-                wrong = ""
+                kotae = ""
                 w4 = ""
                 ck = False
 
                 Monq16()
-                wrong = mkota(1)
+                kotae = mkota(1)
                 For st1 = 1 To cn - 1
-                    If wrong = monkotas(st1) Then
+                    If kotae = monkotas(st1) Then
                         ck = True
                     End If
                 Next
@@ -548,7 +548,7 @@ Partial Public Class Form81
             mondai(now) = monst(1)
             mondai(now + 10) = monst(2)
             mondai(now + 20) = monst(3)
-            monkotas(now) = wrong
+            monkotas(now) = kotae
             monkotas(now + 10) = mkota(2)
 
 
