@@ -9,7 +9,7 @@ Partial Class Form81
     ''' short, and those spaces are later drawn as ordinary 14 px advances.
     ''' </summary>
     Sub gyou23(ByVal xx As Integer, ByVal yy As Integer, ByVal st As String, ByVal su As Integer)
-        Dim xx1, yy1, i, j, l, p, sx, ren, rootw, mozisuu, bname, x, ykt As Integer
+        Dim xx1, yy1, i, j, l, p, sx, rootw, mozisuu, bname, x, ykt As Integer
         Dim dd As String
         Dim nnn As String
         Dim s1, s2 As String
@@ -184,15 +184,15 @@ Partial Class Form81
                 ElseIf s2 = "1" Then
                     g3.DrawString(s1, fnt, Brushes.Black, xx + xx1, yy)
                     xx1 = xx1 + s1.Length * 15
-                    mozisuu = mozisuu + s1.ToString.Length
-                ElseIf s1.ToString.Length < s2.ToString.Length Then
+                    mozisuu = mozisuu + s1.Length
+                ElseIf s1.Length < s2.Length Then
 
                     '英数文字の場合　→　分母が長い
-                    sx = (s2.ToString.Length - s1.ToString.Length) * 7
+                    sx = (s2.Length - s1.Length) * 7
                     ' For 3/12, sx = 7 and bname = 2*13+5 = 31, so the bar runs from xx+xx1+5 to
                     ' xx+xx1+44 and xx1 advances 43.
                     l = xx + xx1 + 5
-                    i = 0 : j = 0 : ren = 0 : rootw = 0 : p = 0
+                    i = 0 : j = 0 : rootw = 0 : p = 0
                     For x = 0 To s1.Length - 1
                         If s1.Substring(x, 1) = "√" Then
                             g3.DrawString("√", fnt, Brushes.Black, l, yy - 12)
@@ -231,18 +231,18 @@ Partial Class Form81
                             g3.DrawString(s2.Substring(x, 1), fnt, Brushes.Black, xx + xx1 + 5 + 15 * x, 23 + yy - 12)
                         End If
                     Next
-                    bname = s2.ToString.Length * 13 + 5
+                    bname = s2.Length * 13 + 5
                     g3.DrawLine(pen1b, xx + xx1 + 5, 25 + yy - 12, xx + xx1 + bname + 13, 25 + yy - 12)
                     xx1 = xx1 + bname + 7 + 5
-                    mozisuu = mozisuu + s2.ToString.Length + 1
+                    mozisuu = mozisuu + s2.Length + 1
                 Else
                     '英数文字の場合　→　分子が長い
-                    sx = (s1.ToString.Length - s2.ToString.Length) * 7
+                    sx = (s1.Length - s2.Length) * 7
                     ' sx centres the shorter denominator at 7 px per character of difference, half
                     ' the 14 px numerator pitch. For 12/5, sx = 7, the bar ends at xx+xx1+40 and
                     ' xx1 advances 40.
                     l = xx + xx1 + 5
-                    i = 0 : j = 0 : ren = 0 : rootw = 0 : p = 0
+                    i = 0 : j = 0 : rootw = 0 : p = 0
                     For x = 0 To s1.Length - 1
                         If s1.Substring(x, 1) = "√" Then
                             g3.DrawString("√", fnt, Brushes.Black, l, yy - 12)
@@ -292,10 +292,10 @@ Partial Class Form81
                             g3.DrawString(s2.Substring(x, 1), fnt, Brushes.Black, xx + xx1 + 5 + sx + rootw + 15 * x, 23 + yy - 12)
                         End If
                     Next
-                    bname = s1.ToString.Length * 14 + 5
+                    bname = s1.Length * 14 + 5
                     g3.DrawLine(pen1b, xx + xx1 + 5, 25 + yy - 12, xx + xx1 + bname + 7 + i, 25 + yy - 12)
                     xx1 = xx1 + bname + 7 + 5 + i - 5
-                    mozisuu = mozisuu + s1.ToString.Length + 1
+                    mozisuu = mozisuu + s1.Length + 1
 
                 End If
 
@@ -332,7 +332,7 @@ Partial Class Form81
                 ' The line breaks once mozisuu reaches 2*su or xx1 passes 27*su px; with su = 20
                 ' that is 40 units or 540 px. The next line starts yy1 = 40 px lower at the left
                 ' margin.
-                x = xx1 : mozisuu = 0 : yy = yy + yy1 : xx1 = 0
+                mozisuu = 0 : yy = yy + yy1 : xx1 = 0
 
             End If
 

@@ -359,8 +359,6 @@ Partial Public Class Form81
         Dim xx, yy As Integer
         Dim xmax, ymax, xmin, ymin As Integer
 
-        Dim tk(2) As Integer
-
         hpen.DashPattern = New Single() {5, 5, 5, 5}
 
         g3.FillRectangle(Brushes.White, 0, 0, PictureBox3.Width, PictureBox3.Height)
@@ -403,8 +401,6 @@ Partial Public Class Form81
                 len = 20
         End Select
 
-        Dim monst As String
-
         Dim mab As Integer
 
         mab = Senatai(ax(3), ay(3), ax(1), ay(1), len, 1, mab.ToString, False, 1, False)
@@ -446,22 +442,22 @@ Partial Public Class Form81
             ay(i) = ay(i) - (yy - 330)
         Next
 
-        pg.DrawString("A", fntc, Brushes.Black, CSng(ax(3) - 20), CSng(ay(3) - 40))
-        pg.DrawString("B", fntc, Brushes.Black, CSng(ax(1) - 20), CSng(ay(1)))
-        pg.DrawString("C", fntc, Brushes.Black, CSng(ax(2) - 20), CSng(ay(2)))
+        pg.DrawString("A", fntc, Brushes.Black, ax(3) - 20, ay(3) - 40)
+        pg.DrawString("B", fntc, Brushes.Black, ax(1) - 20, ay(1))
+        pg.DrawString("C", fntc, Brushes.Black, ax(2) - 20, ay(2))
 
         If ax(4) - ax(5) < 80 Then
-            pg.DrawString("D", fntc, Brushes.Black, CSng(ax(4) - 5), CSng(ay(4) - 40))
+            pg.DrawString("D", fntc, Brushes.Black, ax(4) - 5, ay(4) - 40)
         Else
-            pg.DrawString("D", fntc, Brushes.Black, CSng(ax(4) - 20), CSng(ay(4) - 40))
+            pg.DrawString("D", fntc, Brushes.Black, ax(4) - 20, ay(4) - 40)
         End If
 
         ' When E is within 150 px of A, its label goes below the line, away from A's label. D's
         ' label moves right for the same reason when D is within 80 px of E.
         If ax(5) - ax(3) < 150 Then
-            pg.DrawString("E", fntc, Brushes.Black, CSng(ax(5) - 12), CSng(ay(5) + 20))
+            pg.DrawString("E", fntc, Brushes.Black, ax(5) - 12, ay(5) + 20)
         Else
-            pg.DrawString("E", fntc, Brushes.Black, CSng(ax(5) - 20), CSng(ay(5) - 40))
+            pg.DrawString("E", fntc, Brushes.Black, ax(5) - 20, ay(5) - 40)
         End If
 
         pg.DrawLine(pen2b, ax(1), ay(1), ax(2), ay(2))
@@ -519,9 +515,7 @@ Partial Public Class Form81
 
         mkota(1) = "x=" & mkota(1) & "@cm@"
 
-        monst = "　下の図の長方形ABCDの辺AD上に，∠BEC=∠Rとなる点Eをとるとき，xの値を求めなさい。"
-
-        Me.monst(1) = monst
+        Me.monst(1) = "　下の図の長方形ABCDの辺AD上に，∠BEC=∠Rとなる点Eをとるとき，xの値を求めなさい。"
         Me.monst(2) = "xの値"
         Me.monst(3) = ""
 
@@ -616,11 +610,11 @@ Partial Public Class Form81
         pg.DrawLine(pen2b, ax(5), ay(5), ax(2), ay(2))
         pg.DrawLine(pen2b, ax(5), ay(5), ax(3), ay(3))
 
-        pg.DrawString("A", fntc, Brushes.Black, CSng(ax(4) - 20), CSng(ay(4) - 40))
-        pg.DrawString("B", fntc, Brushes.Black, CSng(ax(1) - 20), CSng(ay(1)))
-        pg.DrawString("C", fntc, Brushes.Black, CSng(ax(2) - 20), CSng(ay(2)))
-        pg.DrawString("D", fntc, Brushes.Black, CSng(ax(5) - 20), CSng(ay(5) - 40))
-        pg.DrawString("E", fntc, Brushes.Black, CSng(ax(3) - 20), CSng(ay(3)))
+        pg.DrawString("A", fntc, Brushes.Black, ax(4) - 20, ay(4) - 40)
+        pg.DrawString("B", fntc, Brushes.Black, ax(1) - 20, ay(1))
+        pg.DrawString("C", fntc, Brushes.Black, ax(2) - 20, ay(2))
+        pg.DrawString("D", fntc, Brushes.Black, ax(5) - 20, ay(5) - 40)
+        pg.DrawString("E", fntc, Brushes.Black, ax(3) - 20, ay(3))
 
         Dim m1, m2, m3 As Integer
 
@@ -628,10 +622,6 @@ Partial Public Class Form81
 
         Dim bn As Integer
         Dim bt As Integer
-
-        Dim monst As String
-
-        monst = ""
 
         ' Each pair m1:m2 comes with BC = m3, a multiple picked from four values.
         Select Case rnd.Next(0, 7)
@@ -681,9 +671,9 @@ Partial Public Class Form81
         ax(8) = nn(1)
         ay(8) = nn(2)
 
-        pg.DrawString("F", fntc, Brushes.Black, CSng(ax(6) - 25), CSng(ay(6) - 30))
-        pg.DrawString("G", fntc, Brushes.Black, CSng(ax(7) - 5), CSng(ay(7) - 30))
-        pg.DrawString("H", fntc, Brushes.Black, CSng(ax(8) - 25), CSng(ay(8) - 40))
+        pg.DrawString("F", fntc, Brushes.Black, ax(6) - 25, ay(6) - 30)
+        pg.DrawString("G", fntc, Brushes.Black, ax(7) - 5, ay(7) - 30)
+        pg.DrawString("H", fntc, Brushes.Black, ax(8) - 25, ay(8) - 40)
 
         pg.DrawLine(pen2b, ax(6), ay(6), ax(3), ay(3))
 
@@ -745,14 +735,11 @@ Partial Public Class Form81
         mkota(2) = "FG:GH:HE=" & bn.ToString & ":" & bt.ToString & ":" & bhr.ToString
 
         '        問4.合同な正三角形△ABCと△DCEで,点B,C,Eが一直線上にある。
-        Dim sn4 As String
-
-        sn4 = "　合同な正三角形△ABCと△DCEで，点B,C,Eが一直線上にある。" &
+        Me.monst(1) = "　合同な正三角形△ABCと△DCEで，点B,C,Eが一直線上にある。" &
         "AF:FB=" & m1.ToString & ":" & m2.ToString &
         "で，直線FEと辺AC，DCとの交点をG,Hとするとき，" &
         "GCの長さとFG:GH:HEの比を求めなさい。"
 
-        Me.monst(1) = sn4
         Me.monst(2) = "GCの長さ"
         Me.monst(3) = "比"
 

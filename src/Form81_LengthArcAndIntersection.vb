@@ -274,20 +274,20 @@ Partial Public Class Form81
                             If num2 = "1" Then
                                 pg.DrawString(num1, fnt1, Brushes.Black, x0 + ofsx, y0)
                                 ofsx = ofsx + num1.Length * 15
-                                keta = keta + num1.ToString.Length
+                                keta = keta + num1.Length
                             Else
                                 ' A shorter numerator is centred over the denominator by 7 pixels,
                                 ' half a character, per missing digit; "3" over "12" gives k = 7.
                                 ' The bar is 13 pixels per denominator digit plus 5.
-                                If num1.ToString.Length < num2.ToString.Length Then
-                                    k = (num2.ToString.Length - num1.ToString.Length) * 7
-                                    pg.DrawString(num1.ToString, fnt1, Brushes.Black, x0 + ofsx + 5 + k, y0 - 13)
-                                    pg.DrawString(num2.ToString, fnt1, Brushes.Black, x0 + ofsx + 5, 23 + y0 - 12)
-                                    h = (num2.ToString.Length * 13) + 5
+                                If num1.Length < num2.Length Then
+                                    k = (num2.Length - num1.Length) * 7
+                                    pg.DrawString(num1, fnt1, Brushes.Black, x0 + ofsx + 5 + k, y0 - 13)
+                                    pg.DrawString(num2, fnt1, Brushes.Black, x0 + ofsx + 5, 23 + y0 - 12)
+                                    h = (num2.Length * 13) + 5
                                     pg.DrawLine(pen2b, x0 + ofsx + 5, 25 + y0 - 12, x0 + ofsx + h + 7, 25 + y0 - 12)
-                                    keta = keta + num2.ToString.Length + 1
+                                    keta = keta + num2.Length + 1
                                 Else
-                                    k = (num1.ToString.Length - num2.ToString.Length) * 7
+                                    k = (num1.Length - num2.Length) * 7
                                     c = x0 + ofsx + 5
                                     d = 0
                                     e = 0
@@ -312,8 +312,8 @@ Partial Public Class Form81
                                         f = c + 5
                                         pg.DrawLine(pen2b, e, y0 - 10, f, y0 - 10)
                                     End If
-                                    pg.DrawString(num2.ToString, fnt1, Brushes.Black, x0 + ofsx + 5 + k + g, 23 + y0 - 12)
-                                    h = (num1.ToString.Length * 13) + 5
+                                    pg.DrawString(num2, fnt1, Brushes.Black, x0 + ofsx + 5 + k + g, 23 + y0 - 12)
+                                    h = (num1.Length * 13) + 5
 
                                     pg.DrawLine(pen2b, x0 + ofsx + 5, 25 + y0 - 12, x0 + ofsx + h + 7 + d, 25 + y0 - 12)
 
@@ -366,7 +366,7 @@ Partial Public Class Form81
                 End If
 
                 ' Cases 2 and 3 return the rounded pixel length, not divided by bai.
-                Senatai = Math.Round(len1)
+                Senatai = len1
 
             Case 3
 
@@ -387,7 +387,7 @@ Partial Public Class Form81
                     End If
                 End If
 
-                Senatai = Math.Round(len1)
+                Senatai = len1
 
         End Select
 

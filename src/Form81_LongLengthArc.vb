@@ -200,20 +200,20 @@ Partial Public Class Form81
                                 If buncpy = "1" Then  '分母が１だと分子のみの表示にする。分母と分子の位置１５　53/1
                                     pg.DrawString(cpy, fnt1, Brushes.Black, xxa + xxxa, yoko4) '分子
                                     xxxa = xxxa + (cpy.Length * 15) '15=数字一つの長さ
-                                    nnn = nnn + cpy.ToString.Length '数字の桁数を求める
+                                    nnn = nnn + cpy.Length '数字の桁数を求める
                                 Else
                                     ' A shorter numerator moves right 7 px per missing digit to
                                     ' centre it, so 43/512 shifts it 7 px. The bar spans 13 px per
                                     ' denominator digit plus 7, which is 46 px for 512.
-                                    If cpy.ToString.Length < buncpy.ToString.Length Then '分子忰さい場合　43/51
-                                        replong = (buncpy.ToString.Length - cpy.ToString.Length) * 7 '桁数の差に７を掛ける。桁数が多いほど広がる。
-                                        pg.DrawString(cpy.ToString, fnt1, Brushes.Black, xxa + xxxa + 5 + replong, yoko4 - 13)
-                                        pg.DrawString(buncpy.ToString, fnt1, Brushes.Black, xxa + xxxa + 5, 23 + yoko4 - 12)
-                                        cpytenlong = (buncpy.ToString.Length * 13) + 5
+                                    If cpy.Length < buncpy.Length Then '分子忰さい場合　43/51
+                                        replong = (buncpy.Length - cpy.Length) * 7 '桁数の差に７を掛ける。桁数が多いほど広がる。
+                                        pg.DrawString(cpy, fnt1, Brushes.Black, xxa + xxxa + 5 + replong, yoko4 - 13)
+                                        pg.DrawString(buncpy, fnt1, Brushes.Black, xxa + xxxa + 5, 23 + yoko4 - 12)
+                                        cpytenlong = (buncpy.Length * 13) + 5
                                         pg.DrawLine(pen2b, xxa + xxxa + 5, 25 + yoko4 - 12, xxa + xxxa + cpytenlong + 7, 25 + yoko4 - 12)  ' pen2bは２つ
-                                        nnn = nnn + buncpy.ToString.Length + 1
+                                        nnn = nnn + buncpy.Length + 1
                                     Else '分子多い場合　 123/4
-                                        replong = (cpy.ToString.Length - buncpy.ToString.Length) * 7 '桁数の差に７を掛ける。桁数が多いほど広がる。
+                                        replong = (cpy.Length - buncpy.Length) * 7 '桁数の差に７を掛ける。桁数が多いほど広がる。
                                         yoko3 = xxa + xxxa + 5
                                         naga2 = 0
                                         naga2a = 0
@@ -235,8 +235,8 @@ Partial Public Class Form81
                                             naga2b = yoko3 + 5
                                             pg.DrawLine(pen2b, naga2a, yoko4 - 10, naga2b, yoko4 - 10) '１つめの線のみ
                                         End If
-                                        pg.DrawString(buncpy.ToString, fnt1, Brushes.Black, xxa + xxxa + 5 + replong + goukei, 23 + yoko4 - 12)
-                                        cpytenlong = (cpy.ToString.Length * 13) + 5
+                                        pg.DrawString(buncpy, fnt1, Brushes.Black, xxa + xxxa + 5 + replong + goukei, 23 + yoko4 - 12)
+                                        cpytenlong = (cpy.Length * 13) + 5
                                         pg.DrawLine(pen2b, xxa + xxxa + 5, 25 + yoko4 - 12, xxa + xxxa + cpytenlong + 7 + naga2, 25 + yoko4 - 12)  ' pen2bは２つ
                                     End If
                                 End If
@@ -270,7 +270,7 @@ Partial Public Class Form81
                     End If
                 End If
                 ' Unlike modes 0 and 1, this returns the raw length without dividing by bai.
-                Senatailong = System.Convert.ToInt32(ln) '元の長さを返す
+                Senatailong = ln '元の長さを返す
 
             Case 3 '等分数　長文
                 mozi1 = Math.Round(ln / bai).ToString 'syou
@@ -287,7 +287,7 @@ Partial Public Class Form81
                     End If
                 End If
                 ' Returns the raw length, even though the label shows the length over bai.
-                Senatailong = Convert.ToInt32(ln) ''元の長さを返す
+                Senatailong = ln ''元の長さを返す
         End Select
         '△△△繰り返しの時は普通に△△△
 
@@ -314,25 +314,18 @@ Partial Public Class Form81
     ''' </summary>
     Public Function Senlonghyouji(ByVal ax As Integer, ByVal ay As Integer, ByVal bx As Integer, ByVal by As Integer, ByVal syurui As Integer) As Integer()
         Dim kakudo As Single
-        Dim kakudo1 As Single
         Dim kakudo2 As Single
         ' xyz(2) holds three elements. x goes in 1, y in 2, and element 0 stays 0.
         Dim x2, x8, y8, x9, y9, xyz(2) As Integer 'メインプログラムで使用すべき新たな始点終点
-        Dim pgx, pgy, pgx1, pgy1, pgx2, pgy2 As Integer
-
-        pgx = (ax + bx) / 2   '中心点
-        pgy = (ay + by) / 2   '中心点
+        Dim ln As Integer
 
         '以降に処理の本題
 
         kakudo = Math.Atan2(by - ay, bx - ax) * 180 / Math.PI   '線の角度
 
-        pgx2 = Math.Sqrt((ax - bx) ^ 2 + (ay - by) ^ 2) '長さ計算（三平方の定理）
-        pgy2 = pgx2 / 7
-        pgx1 = pgx2 * 2 / 7
-        x2 = pgx2 * 3 / 7
-        kakudo1 = Math.Abs(Math.Atan2(150, pgx2) * 180 / Math.PI)
-        kakudo2 = Math.Abs(Math.Atan2(170, pgx2) * 180 / Math.PI)
+        ln = Math.Sqrt((ax - bx) ^ 2 + (ay - by) ^ 2) '長さ計算（三平方の定理）
+        x2 = ln * 3 / 7
+        kakudo2 = Math.Abs(Math.Atan2(170, ln) * 180 / Math.PI)
 
         '//////////////////////////////////////////////////標準線は170度と150度。間の170度を省く
 
@@ -348,10 +341,8 @@ Partial Public Class Form81
             y9 = by + x2 * Math.Sin((180 + kakudo + kakudo2 * 1) / 180 * Math.PI) '長さ170mm
         End If
 
-        pgx1 = (x8 + x9) / 2   '平均位置x
-        pgy1 = (y8 + y9) / 2   '平均位置y
-        xyz(1) = pgx1
-        xyz(2) = pgy1
+        xyz(1) = (x8 + x9) / 2   '平均位置x
+        xyz(2) = (y8 + y9) / 2   '平均位置y
         Senlonghyouji = xyz   '複数の戻り値
 
     End Function
@@ -363,24 +354,17 @@ Partial Public Class Form81
     ''' </summary>
     Public Function Senhyouji(ByVal ax As Integer, ByVal ay As Integer, ByVal bx As Integer, ByVal by As Integer, ByVal syurui As Integer) As Integer()
         Dim kakudo As Single
-        Dim kakudo1 As Single
         Dim kakudo2 As Single
         Dim x2, x8, y8, x9, y9, xyz(2) As Integer 'メインプログラムで使用すべき新たな始点終点
-        Dim pgx, pgy, pgx1, pgy1, pgx2, pgy2 As Integer
-
-        pgx = (ax + bx) / 2   '中心点
-        pgy = (ay + by) / 2   '中心点
+        Dim ln As Integer
 
         '以降に処理の本題
 
         kakudo = Math.Atan2(by - ay, bx - ax) * 180 / Math.PI   '線の角度
 
-        pgx2 = Math.Sqrt((ax - bx) ^ 2 + (ay - by) ^ 2) '長さ計算（三平方の定理）
-        pgy2 = pgx2 / 7
-        pgx1 = pgx2 * 2 / 7
-        x2 = pgx2 * 3 / 7
-        kakudo1 = Math.Abs(Math.Atan2(80, pgx2) * 180 / Math.PI)
-        kakudo2 = Math.Abs(Math.Atan2(110, pgx2) * 180 / Math.PI)
+        ln = Math.Sqrt((ax - bx) ^ 2 + (ay - by) ^ 2) '長さ計算（三平方の定理）
+        x2 = ln * 3 / 7
+        kakudo2 = Math.Abs(Math.Atan2(110, ln) * 180 / Math.PI)
 
         If syurui = 1 Then   '＞    large　４ ・・・　16個  3 ・・・　8個
             x8 = ax + x2 * Math.Cos((kakudo + kakudo2 * 1) / 180 * Math.PI)
@@ -394,10 +378,8 @@ Partial Public Class Form81
             y9 = by + x2 * Math.Sin((180 + kakudo + kakudo2 * 1) / 180 * Math.PI)
         End If
 
-        pgx1 = (x8 + x9) / 2   '平均位置x
-        pgy1 = (y8 + y9) / 2   '平均位置y
-        xyz(1) = pgx1
-        xyz(2) = pgy1
+        xyz(1) = (x8 + x9) / 2   '平均位置x
+        xyz(2) = (y8 + y9) / 2   '平均位置y
         Senhyouji = xyz   '複数の戻り値
 
     End Function

@@ -80,9 +80,6 @@ Partial Public Class Form81
         pg.DrawString("E", fntc, Brushes.Black, xx(3) - 20, yy(3))
 
         Dim ab, ac, n1 As Integer, ftg, fth As Integer, a1, a2 As Integer
-        Dim s1, s2 As String
-
-        s2 = ""
         Select Case rnd.Next(0, 7)
             Case 0
                 ftg = 1
@@ -174,9 +171,7 @@ Partial Public Class Form81
         n4 = n4 \ a3
 
         mkota(2) = "FG:GH=" + a1.ToString + ":" + a2.ToString
-        s1 = "　合同な正三角形△ABCと△DCEで，点B,C,Eが一直線上にある。" + "AF:FB=" + ftg.ToString + ":" + fth.ToString + "で，直線FEと辺AC，DCとの交点をG,Hとするとき，HCの長さとFG:GHの比を求めなさい。"
-
-        monst(1) = s1
+        monst(1) = "　合同な正三角形△ABCと△DCEで，点B,C,Eが一直線上にある。" + "AF:FB=" + ftg.ToString + ":" + fth.ToString + "で，直線FEと辺AC，DCとの交点をG,Hとするとき，HCの長さとFG:GHの比を求めなさい。"
 
         monst(2) = "HCの長さ"
         monst(3) = "比"

@@ -12,7 +12,7 @@ Partial Public Class Form81
     ''' each pass drops the character just handled.
     ''' </summary>
     Sub gyou2(ByVal xx As Integer, ByVal yy As Integer, ByVal st As String, ByVal su As Integer)
-        Dim iii, iy, dx, dd, aa, cnt As Integer
+        Dim iii, iy, dx, aa, cnt As Integer
         Dim x2, x4, x5, x6, x7, x8, xend, t As Integer
         Dim s1, s2 As String
         Dim cha, cha1 As String
@@ -188,13 +188,13 @@ Partial Public Class Form81
                 ElseIf s2 = "1" Then
                     g.DrawString(s1, fnt, Brushes.Black, xx + dx, yy)
                     dx += s1.Length * 13 + s1.Length * 2
-                    t += s1.ToString.Length
+                    t += s1.Length
                 Else
-                    If s1.ToString.Length < s2.ToString.Length Then
+                    If s1.Length < s2.Length Then
                         ' Centres the shorter numerator, about half of a 14 px character per extra
                         ' denominator character. For numerator "3" and denominator "12", x4 = 7.
                         ' The bar length then follows the denominator.
-                        x4 = (s2.ToString.Length - s1.ToString.Length) * 7
+                        x4 = (s2.Length - s1.Length) * 7
                         x5 = xx + dx + 5
                         aa = 0
                         x6 = 0
@@ -264,14 +264,14 @@ Partial Public Class Form81
                                 End If
                             End If
                         Next
-                        x8 = s2.ToString.Length * 13 + 5
+                        x8 = s2.Length * 13 + 5
                         g.DrawLine(pen1b, xx + dx + 5, 25 + yy - 12, xx + dx + x8 + 13, 25 + yy - 12)
                         dx = dx + x8 + 7 + 5
-                        t += s2.ToString.Length + 1
+                        t += s2.Length + 1
                     Else
                         ' Here the numerator is the longer part, so x4 shifts the denominator
                         ' instead. x2 adds 2 px when the numerator holds a root.
-                        x4 = (s1.ToString.Length - s2.ToString.Length) * 7
+                        x4 = (s1.Length - s2.Length) * 7
                         x5 = xx + dx + 5
                         aa = 0
                         x6 = 0
@@ -340,10 +340,10 @@ Partial Public Class Form81
                         Next
                         ' The bar length follows the numerator, plus aa (6 px) when it holds a
                         ' root.
-                        x8 = s1.ToString.Length * 14 + 5
+                        x8 = s1.Length * 14 + 5
                         g.DrawLine(pen1b, xx + dx + 5, 25 + yy - 12, xx + dx + x8 + 7 + aa, 25 + yy - 12)
                         dx = dx + x8 + 7 + 5 + aa - 5
-                        t += s1.ToString.Length + 1
+                        t += s1.Length + 1
                     End If
                 End If
             Else
@@ -375,7 +375,6 @@ Partial Public Class Form81
                     st = st.Remove(0, 1)
                 End If
 
-                dd = dx
                 t = 0
                 yy += iy
                 dx = 0

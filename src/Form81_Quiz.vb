@@ -31,7 +31,6 @@ Partial Public Class Form81
         x(8) = 300 : y(8) = 340
 
         Dim rr As Integer
-        Dim cn As Integer
 
         Dim r(4) As Integer
         ' Next(1, 4) gives 1 to 3, so the outer radius is 8, 16 or 24 cm. The largest numerator is
@@ -87,7 +86,6 @@ Partial Public Class Form81
                 ' this solid is 2πr³(512 − 1 − 8 − 64)/3 = 2πr³·439/3. ans holds only the
                 ' numerator, 2·439·r³.
                 ans = r(1) * r(1) * r(1) * 439 * 2
-                cn = 3
                 ' ans divides by 3 only when r(1) is 3. For r(1)=3, ans is 23706, shown as 7902π.
                 ' For r(1)=1, ans is 878, kept as the fraction 878/3.
                 If ans Mod 3 = 0 Then
@@ -113,7 +111,6 @@ Partial Public Class Form81
 
                 ' Only the holes of radius r(1) and r(3) are cut here, so 512 − 1 − 64 = 447.
                 ans = r(1) * r(1) * r(1) * 447 * 2
-                cn = 3
                 If ans Mod 3 = 0 Then
                     mkota(1) = (ans / 3).ToString & "π@cm@~"
                 Else
@@ -135,7 +132,6 @@ Partial Public Class Form81
 
                 ' Holes of radius r(2) and r(3): 512 − 8 − 64 = 440.
                 ans = r(1) * r(1) * r(1) * 440 * 2
-                cn = 3
                 If ans Mod 3 = 0 Then
                     mkota(1) = (ans / 3).ToString & "π@cm@~"
                 Else
@@ -157,7 +153,6 @@ Partial Public Class Form81
 
                 ' Holes of radius r(1) and r(2): 512 − 1 − 8 = 503.
                 ans = r(1) * r(1) * r(1) * 503 * 2
-                cn = 3
                 If ans Mod 3 = 0 Then
                     mkota(1) = (ans / 3).ToString & "π@cm@~"
                 Else
@@ -178,7 +173,7 @@ Partial Public Class Form81
     Public Sub mon1()
         monnum = 1
         Dim cn, now, i1, st1 As Integer
-        Dim w4, kotae As String
+        Dim kotae As String
         Dim ck As Boolean
         ' Both pictures are cleared and the answer panel is reattached before generating, so
         ' nothing from the previous set stays visible.
@@ -204,7 +199,6 @@ Partial Public Class Form81
             ' gives twelve: three scales times four cases, all distinct.
             Do
                 kotae = ""
-                w4 = ""
                 ck = False
 
                 Monq11()
@@ -258,7 +252,7 @@ Partial Public Class Form81
     Public Sub mon2()
         monnum = 2
         Dim cn, now, i1, st1 As Integer
-        Dim w4, kotae As String
+        Dim kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -277,7 +271,6 @@ Partial Public Class Form81
             now = now + 1
             Do
                 kotae = ""
-                w4 = ""
                 ck = False
 
                 Monq12()
@@ -322,7 +315,7 @@ Partial Public Class Form81
     Public Sub mon3()
         monnum = 3
         Dim cn, now, i1, st1 As Integer
-        Dim w4, kotae As String
+        Dim kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -341,7 +334,6 @@ Partial Public Class Form81
             now = now + 1
             Do
                 kotae = ""
-                w4 = ""
                 ck = False
 
                 Monq13()
@@ -386,7 +378,7 @@ Partial Public Class Form81
     Public Sub mon4()
         monnum = 3
         Dim cn, now, i1, st1 As Integer
-        Dim w4, kotae As String
+        Dim kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -405,7 +397,6 @@ Partial Public Class Form81
             now = now + 1
             Do
                 kotae = ""
-                w4 = ""
                 ck = False
 
                 Monq14()
@@ -450,7 +441,7 @@ Partial Public Class Form81
     Public Sub mon5()
         monnum = 3
         Dim cn, now, i1, st1 As Integer
-        Dim w4, kotae As String
+        Dim kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -469,7 +460,6 @@ Partial Public Class Form81
             now = now + 1
             Do
                 kotae = ""
-                w4 = ""
                 ck = False
 
                 Monq15()
@@ -515,7 +505,7 @@ Partial Public Class Form81
     Public Sub mon6()
         monnum = 3
         Dim cn, now, i1, st1 As Integer
-        Dim w4, kotae As String
+        Dim kotae As String
         Dim ck As Boolean
         g.FillRectangle(Brushes.White, 0, 0, 600, 600)
         g3.FillRectangle(Brushes.White, 0, 0, 300, 600)
@@ -534,7 +524,6 @@ Partial Public Class Form81
             now = now + 1
             Do
                 kotae = ""
-                w4 = ""
                 ck = False
 
                 Monq16()
@@ -636,8 +625,6 @@ Partial Public Class Form81
         ' Labels are drawn at heights 20 and 120, each with its answer 40 below and indented by
         ' 20.
         g3.FillRectangle(Brushes.White, 0, 0, 230, 600)
-        Dim now As String
-        now = ""
         gyou23(0, 20, monst(2), 18)
         gyou23(20, 60, mkota(1), 18)
         If monst(3) <> "" Then

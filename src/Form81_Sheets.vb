@@ -18,7 +18,7 @@ Partial Public Class Form81
         g3 = gc
         If RadioButton1.Checked Then fnt = fntn
 
-        gc.FillRectangle(Brushes.White, 0, 0, 1300, 1935)
+        gc.FillRectangle(Brushes.White, 0, 0, canvas.Width, canvas.Height)
         For n As Integer = 1 To 6
             gc.ResetTransform()
             gc.TranslateTransform(((n - 1) Mod 2) * 650, 135 + ((n - 1) \ 2) * 600)
@@ -59,8 +59,8 @@ Partial Public Class Form81
     End Sub
 
     ''' <summary>
-    ''' Fills slot now with one new problem of type syurui (1 to 6) and stores it as mon1 to mon6
-    ''' store a slot.
+    ''' Fills slot now with one new problem of type syurui (1 to 6) and stores it the way mon1 to
+    ''' mon6 store a slot.
     ''' </summary>
     Public Sub monslot(ByVal now As Integer, ByVal syurui As Integer)
         Select Case syurui
